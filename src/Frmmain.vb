@@ -1,0 +1,66 @@
+Imports System.Runtime.InteropServices
+
+Public Class Frmmain
+    
+    
+    Private FirstOpen As Integer '第一次打开
+    <DllImport("user32.dll", CharSet:=CharSet.Ansi, _
+     SetLastError:=True, ExactSpelling:=True)> _
+     Shared Function SetForegroundWindow(ByVal hWnd As IntPtr) As Integer
+    End Function
+
+    Private Sub Frmmain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        NotifyIcon1.Text = "PPTV直播"
+        NotifyIcon1.BalloonTipTitle = "感谢使用"
+        NotifyIcon1.BalloonTipText = Me.Text
+        ' Resize clears this, so the balloon shows on the first minimize only.
+        FirstOpen = 1
+    End Sub
+
+    Private Sub FrmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        '窗口最小化时隐藏到托盘区
+        If Me.WindowState = FormWindowState.Minimized Then
+            Me.Hide()
+            '第一次隐藏到托盘区时显示托盘气泡提示，提示一次后不再提示
+            If FirstOpen = 1 Then
+                NotifyIcon1.ShowBalloonTip(1500)
+                FirstOpen = 0
+            End If
+        End If
+    End Sub
+
+    Private Sub NotifyIcon1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseClick
+        Dim hWnd As IntPtr
+        '单击左键窗口还原
+        If e.Button = Windows.Forms.MouseButtons.Left Then
+            ' Show first: the form was hidden while minimized and stays minimized until
+            ' WindowState is reset.
+            Me.Show()
+            If Not Me.WindowState = FormWindowState.Normal Then
+                Me.WindowState = FormWindowState.Normal
+            End If
+            hWnd = Me.Handle
+            ' Brings the restored window in front of other programs.
+            SetForegroundWindow(hWnd.ToInt32())
+            '单击右键弹出快捷菜单
+        ElseIf e.Button = Windows.Forms.MouseButtons.Right Then
+            ' Relies on the ContextMenuStrip assigned in the designer; Nothing here would throw.
+            NotifyIcon1.ContextMenuStrip.Show()
+        End If
+    End Sub
+
+    Private Sub 显示ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 显示ToolStripMenuItem.Click
+        Me.Show()
+        If Not Me.WindowState = FormWindowState.Normal Then
+            Me.WindowState = FormWindowState.Normal
+        End If
+        SetForegroundWindow(Me.Handle.ToInt32())
+    End Sub
+
+    ''' <summary>
+    ''' End stops the program at once, raising no form closing events.
+    ''' </summary>
+    Private Sub 退出EToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 退出ToolStripMenuItem.Click
+        End
+    End Sub
+End Class
