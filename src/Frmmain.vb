@@ -61,6 +61,12 @@ Public Class Frmmain
     ''' End stops the program at once, raising no form closing events.
     ''' </summary>
     Private Sub 退出EToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 退出ToolStripMenuItem.Click
+        NotifyIcon1.Visible = False
         End
+    End Sub
+
+    Private Sub Frmmain_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        '程序结束前隐藏托盘图标
+        NotifyIcon1.Visible = False
     End Sub
 End Class
