@@ -1,8 +1,3 @@
-Imports System.Reflection
-Imports System.Text.RegularExpressions
-Imports PPTV直播
-Imports Xunit
-
 ' Needs an X display with a window manager and a system tray (see README.md).
 Public Class FrmmainTests
 
