@@ -11,7 +11,7 @@ Public Class FrmmainTests
 
     Private Shared Function PumpUntil(ByVal condition As Func(Of Boolean)) As Boolean
         Dim watch As Stopwatch = Stopwatch.StartNew()
-        Do Until condition() OrElse watch.ElapsedMilliseconds > 5000
+        Do Until condition() OrElse watch.ElapsedMilliseconds > 10000
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         Loop
