@@ -58,11 +58,11 @@ Public Class Frmmain
     End Sub
 
     ''' <summary>
-    ''' End stops the program at once, raising no form closing events.
+    ''' Closing the main form ends the program, disposing its components.
     ''' </summary>
     Private Sub 退出EToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 退出ToolStripMenuItem.Click
         NotifyIcon1.Visible = False
-        End
+        Me.Close()
     End Sub
 
     Private Sub Frmmain_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed

@@ -1,12 +1,11 @@
 ' Needs an X display with a window manager and a system tray (see README.md).
 Public Class FrmmainTests
 
-    ' The child process of the 退出 test: shows the form, then chooses 退出.
+    ' The child process of the 退出 test: runs the form, then chooses 退出 once it is shown.
     Public Shared Sub Main()
         Dim form As New Frmmain()
-        form.Show()
-        PumpUntil(Function() form.Visible)
-        form.退出ToolStripMenuItem.PerformClick()
+        AddHandler form.Shown, Sub() form.退出ToolStripMenuItem.PerformClick()
+        Application.Run(form)
     End Sub
 
     Private Shared Function PumpUntil(ByVal condition As Func(Of Boolean)) As Boolean
