@@ -61,7 +61,6 @@ Public Class Frmmain
     ''' Closing the main form ends the program, disposing its components.
     ''' </summary>
     Private Sub 退出EToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 退出ToolStripMenuItem.Click
-        NotifyIcon1.Visible = False
         Me.Close()
     End Sub
 
