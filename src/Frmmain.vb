@@ -60,7 +60,7 @@ Public Class Frmmain
     ''' <summary>
     ''' Closing the main form ends the program, disposing its components.
     ''' </summary>
-    Private Sub 退出EToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 退出ToolStripMenuItem.Click
+    Private Sub 退出ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 退出ToolStripMenuItem.Click
         Me.Close()
     End Sub
 
