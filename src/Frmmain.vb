@@ -30,7 +30,6 @@ Public Class Frmmain
     End Sub
 
     Private Sub NotifyIcon1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseClick
-        Dim hWnd As IntPtr
         '单击左键窗口还原
         If e.Button = Windows.Forms.MouseButtons.Left Then
             ' Show first: the form was hidden while minimized and stays minimized until
@@ -39,9 +38,8 @@ Public Class Frmmain
             If Not Me.WindowState = FormWindowState.Normal Then
                 Me.WindowState = FormWindowState.Normal
             End If
-            hWnd = Me.Handle
             ' Brings the restored window in front of other programs.
-            SetForegroundWindow(hWnd.ToInt32())
+            SetForegroundWindow(Me.Handle)
             '单击右键弹出快捷菜单
         ElseIf e.Button = Windows.Forms.MouseButtons.Right Then
             ' Relies on the ContextMenuStrip assigned in the designer; Nothing here would throw.
@@ -54,7 +52,7 @@ Public Class Frmmain
         If Not Me.WindowState = FormWindowState.Normal Then
             Me.WindowState = FormWindowState.Normal
         End If
-        SetForegroundWindow(Me.Handle.ToInt32())
+        SetForegroundWindow(Me.Handle)
     End Sub
 
     ''' <summary>
